@@ -144,7 +144,7 @@ Public Class FileOverwrite
                 fs.Seek(0, IO.SeekOrigin.Begin)
                 Threading.Thread.Sleep(10)
                 ' Loop though the file one byte at a time.
-                For dblPos = 0 To dblSize
+                For dblPos = 0 To dblSize - 1
                     ' Write the next byte in the byte arrar to the file.
                     fs.Write(bytTmp, c, 1)
                 Next
