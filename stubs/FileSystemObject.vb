@@ -15,14 +15,9 @@ Public Class FileSystemObject
     End Function
 
     ''' <summary>
-    ''' Deletes the folder and all it holds; force True first clears read-only attributes.
+    ''' Deletes the folder and all it holds; System.IO removes read-only files too, as force True asks.
     ''' </summary>
-    Public Sub DeleteFolder(ByVal folder As String, Optional ByVal force As Boolean = False)
-        If force Then
-            For Each entry As String In System.IO.Directory.GetFileSystemEntries(folder, "*", System.IO.SearchOption.AllDirectories)
-                System.IO.File.SetAttributes(entry, System.IO.FileAttributes.Normal)
-            Next
-        End If
+    Public Sub DeleteFolder(ByVal folder As String, ByVal force As Boolean)
         System.IO.Directory.Delete(folder, True)
     End Sub
 

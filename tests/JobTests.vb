@@ -23,6 +23,7 @@ Public Class JobTests
         Dim user As String = Environment.UserName
         Dim kept As String = Directory.GetCurrentDirectory()
         Dim hadTitlebar As Boolean = Registry.CurrentUser.OpenSubKey("Software\Titlebar") IsNot Nothing
+        Dim hadOther As Boolean = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Other") IsNot Nothing
         Dim folders() As String = {"C:\Users\" & user & "\Program Files\File Cabinets",
             "C:\Documents and Settings\" & user & "\Start Menu\Programs\File Cabinets",
             "C:\Program Files\Common Files\Titlebar\Cabinets"}
@@ -48,7 +49,7 @@ Public Class JobTests
             End If
         Finally
             Directory.SetCurrentDirectory(kept)
-            Registry.CurrentUser.DeleteSubKeyTree("Software\Titlebar\Other", False)
+            If Not hadOther Then Registry.CurrentUser.DeleteSubKeyTree("Software\Titlebar\Other", False)
             If Not hadTitlebar Then Registry.CurrentUser.DeleteSubKeyTree("Software\Titlebar", False)
         End Try
     End Sub
