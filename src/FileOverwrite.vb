@@ -139,7 +139,7 @@ Public Class FileOverwrite
             For c = 0 To intOverwriteNum
 
                 ' Open the file with a filestream.
-                Dim fs As New System.IO.FileStream(strFile, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+                Using fs As New System.IO.FileStream(strFile, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
                 ' Go to the beginning of the file.
                 fs.Seek(0, IO.SeekOrigin.Begin)
                 Threading.Thread.Sleep(10)
@@ -151,6 +151,7 @@ Public Class FileOverwrite
                 Threading.Thread.Sleep(10)
                 fs.Flush() ' Flush buffer to Disk.
                 fs.Close() ' Close FileStream Connection.
+                End Using
 
                 ' Lets the window repaint between passes on a large file.
                 System.Windows.Forms.Application.DoEvents()

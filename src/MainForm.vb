@@ -57,7 +57,7 @@ Public Class MainForm
         Dim reg_Pos As Microsoft.Win32.RegistryKey 'REG
         Dim Path As String 'DIRECTORY STUFF
         Dim KeyA As Microsoft.Win32.RegistryKey
-        Dim subkey, b As Integer
+        Dim subkey As Integer, b As Long
 
         ProgressForm.Show()
 
@@ -122,7 +122,7 @@ Public Class MainForm
         suc = Microsoft.Win32.Registry.CurrentUser
         suc = suc.OpenSubKey("Software\Titlebar", True)
         For Each s In suc.GetSubKeyNames()
-            If suc.OpenSubKey(s) Is "Cabinets" Then dc = suc.OpenSubKey(s) : suc.DeleteSubKey(s)
+            If s = "Cabinets" Then dc = suc.OpenSubKey(s) : suc.DeleteSubKey(s)
         Next
         ' Titlebar is removed only when no subkeys remain, so other entries under it survive.
         reg_Pos = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar", False)

@@ -35,11 +35,24 @@ Public Class JobTests
             File.WriteAllText(Path.Combine(folders(0), "a.txt"), "data")
             Registry.CurrentUser.CreateSubKey("Software\Titlebar\Cabinets").SetValue("x", "1")
             If otherKey Then Registry.CurrentUser.CreateSubKey("Software\Titlebar\Other")
+            ' The shared folder as it is sized (named with a trailing "\" under Mono) and as it is deleted.
+            Dim common As String = "C:\Program Files\Common Files\Titlebar"
+            Directory.CreateDirectory(common)
+            If otherKey Then
+                Using big As FileStream = File.Create(Path.Combine(Directory.CreateDirectory(common & "\").FullName, "big"))
+                    big.SetLength(3L * 1024 * 1024 * 1024)
+                End Using
+            End If
 
             Dim message As New A0.Message1
             message.Show()
             message.OKbtn.PerformClick()
 
+            If otherKey Then
+                Assert.True(Directory.Exists(common)) ' 3 GB of shared files keep the shared folder
+                Directory.Delete(common)
+                Directory.Delete(common & "\", True)
+            End If
             Assert.Empty(Directory.GetFileSystemEntries("."))
             Dim titlebar As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Titlebar")
             If otherKey Then
