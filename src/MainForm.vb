@@ -37,9 +37,9 @@ Public Class MainForm
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error Resume Next
 
-        Dim frm12 As New Message1
-        frm12.TextBox1.Text = "The 'File Cabinets' program will now make sure all entries installed by the program have been removed."
-        frm12.Show()
+        Dim frmMessage As New Message1
+        frmMessage.TextBox1.Text = "The 'File Cabinets' program will now make sure all entries installed by the program have been removed."
+        frmMessage.Show()
     End Sub
 
     ''' <summary>

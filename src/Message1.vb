@@ -9,10 +9,10 @@ Public Class Message1
 
     Private Sub OKbtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OKbtn.Click
         ' This MainForm is never shown, so its Load never opens another message.
-        Dim frm6 As New MainForm
+        Dim frmMain As New MainForm
         Me.Opacity = 0.5
         System.Threading.Thread.Sleep(500)
         Me.Opacity = 0
-        frm6.RemoveItems()
+        frmMain.RemoveItems()
     End Sub
 End Class
