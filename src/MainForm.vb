@@ -51,13 +51,11 @@ Public Class MainForm
         'ALL THE STUFF THEY WANT TO DO, IN THIS PROGRAM. THEN KILL TTHE PROGRAM ITSELF.
         On Error Resume Next
         Dim q As String
-        Dim suc, dc As Microsoft.Win32.RegistryKey
         Dim s As String
         Dim d As Integer
-        Dim reg_Pos As Microsoft.Win32.RegistryKey 'REG
         Dim Path As String 'DIRECTORY STUFF
-        Dim KeyA As Microsoft.Win32.RegistryKey
-        Dim subkey As Integer, b As Long
+        Dim titlebarKey As Microsoft.Win32.RegistryKey
+        Dim subkeyCount As Integer, b As Long
 
         ProgressForm.Show()
 
@@ -92,9 +90,9 @@ Public Class MainForm
         ProgressForm.FolderProgress.Value = 60
         System.Threading.Thread.Sleep(200)
         'REMOVE THE SUBKEY 'CABINETS' AND ITS VALUES FROM THE REGISTRY.
-        KeyA = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\", True)
-        ' If Software\Titlebar is absent, KeyA is Nothing, and the error just skips this step.
-        KeyA.DeleteSubKeyTree("Cabinets")
+        titlebarKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\", True)
+        ' If Software\Titlebar is absent, titlebarKey is Nothing, and the error just skips this step.
+        titlebarKey.DeleteSubKeyTree("Cabinets")
         ProgressForm.FolderProgress.Value = 70
         System.Threading.Thread.Sleep(100)
         ProgressForm.FolderProgress.Value = 80
@@ -119,15 +117,13 @@ Public Class MainForm
 
         System.Threading.Thread.Sleep(100)
 
-        suc = Microsoft.Win32.Registry.CurrentUser
-        suc = suc.OpenSubKey("Software\Titlebar", True)
-        For Each s In suc.GetSubKeyNames()
-            If s = "Cabinets" Then dc = suc.OpenSubKey(s) : suc.DeleteSubKey(s)
+        titlebarKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar", True)
+        For Each s In titlebarKey.GetSubKeyNames()
+            If s = "Cabinets" Then titlebarKey.DeleteSubKey(s)
         Next
         ' Titlebar is removed only when no subkeys remain, so other entries under it survive.
-        reg_Pos = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar", False)
-        subkey = reg_Pos.SubKeyCount()
-        If subkey = 0 Then
+        subkeyCount = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar", False).SubKeyCount()
+        If subkeyCount = 0 Then
 
             ' False means a missing key raises no error.
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKey("Software\Titlebar", False)
