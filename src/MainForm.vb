@@ -50,12 +50,10 @@ Public Class MainForm
     Sub RemoveItems()
         'ALL THE STUFF THEY WANT TO DO, IN THIS PROGRAM. THEN KILL TTHE PROGRAM ITSELF.
         On Error Resume Next
-        Dim q As String
         Dim s As String
-        Dim d As Integer
         Dim Path As String 'DIRECTORY STUFF
         Dim titlebarKey As Microsoft.Win32.RegistryKey
-        Dim subkeyCount As Integer, b As Long
+        Dim subkeyCount As Integer, dirSize As Long
 
         ProgressForm.Show()
 
@@ -134,12 +132,10 @@ Public Class MainForm
         End If
 
         Path = "C:\Program Files\Common Files\Titlebar\"
-        b = Me.GetDirSize(Path, True)
-        d = b \ 1048576
-        q = CStr(b \ 1024)
+        dirSize = Me.GetDirSize(Path, True)
         ' The shared folder goes only when its contents total under 20 bytes, e.g. one leftover
         ' 12-byte file.
-        If b < 20 Then
+        If dirSize < 20 Then
 
             FileSys.DeleteFolder("C:\Program Files\Common Files\Titlebar", True)
 
