@@ -111,10 +111,10 @@ Public Class FileOverwrite
 
         ' Overwrite file with characters (Can be changed to anything).
         Threading.Thread.Sleep(10)
-        Dim dblSize As Long = 0 '   Size of file.
+        Dim lngSize As Long = 0 '   Size of file.
         Dim i As Integer = 0 '      Overwrite Count.
         Dim c As Integer '          Position Count.
-        Dim dblPos As Long = 0 '    Current Size of file (used to track file pos).
+        Dim lngPos As Long = 0 '    Current Size of file (used to track file pos).
         ' Upper bound intOverwriteNum gives one element per pass.
         Dim bytTmp(intOverwriteNum) As Byte '    Byte array of data to put into file stream as it's screamming along...
         c = 0
@@ -126,7 +126,7 @@ Public Class FileOverwrite
             ' If it is then we have to remove the readonly attribute.
             SetAttr(strFile, FileAttribute.Normal)
             ' Get file size.
-            dblSize = FileLen(strFile)
+            lngSize = FileLen(strFile)
             ' Generate data and put in the byte array.
             For i = 0 To intOverwriteNum
                 ' Character code of the first digit of 1 + i: with intOverwriteNum = 2 the passes
@@ -144,7 +144,7 @@ Public Class FileOverwrite
                 fs.Seek(0, IO.SeekOrigin.Begin)
                 Threading.Thread.Sleep(10)
                 ' Loop though the file one byte at a time.
-                For dblPos = 0 To dblSize - 1
+                For lngPos = 0 To lngSize - 1
                     ' Write the next byte in the byte arrar to the file.
                     fs.Write(bytTmp, c, 1)
                 Next
